@@ -3,9 +3,11 @@ namespace AxRegistryLib
     using RegistryLib;
     using System;
     using System.ComponentModel;
+    using System.IO;
     using System.Runtime.InteropServices;
     using System.Windows.Forms;
     using System.Runtime.CompilerServices;
+    using Microsoft.VisualBasic;
 
     /// <summary>
     /// DesignTimeVisible lets the control appear in the Forms designer. The Clsid names the ActiveX
@@ -493,6 +495,31 @@ namespace AxRegistryLib
         }
 
         /// <summary>
+        /// Where the host has no ActiveX support (Mono), base.CreateHandle throws
+        /// NotSupportedException and never attaches the control. The control is invisible at run
+        /// time, so the wrapper goes on without a window and attaches it here, once, giving it the
+        /// OcxState a live control has.
+        /// </summary>
+        protected override void CreateHandle()
+        {
+            try
+            {
+                base.CreateHandle();
+            }
+            catch (NotSupportedException)
+            {
+                if (this.ocx == null)
+                {
+                    this.AttachInterfaces();
+                    if (this.ocx != null)
+                    {
+                        this.OcxState = new AxHost.State(new MemoryStream(), 1, false, null);
+                    }
+                }
+            }
+        }
+
+        /// <summary>
         /// AxHost calls this once the ActiveX control has been created. It is the only place that
         /// assigns the interface every member below forwards to.
         /// </summary>
@@ -500,10 +527,11 @@ namespace AxRegistryLib
         {
             try
             {
-                // If GetOcx fails or the object does not implement IRegistryAx, the exception is
-                // discarded and ocx stays null. Every property and method then throws
+                // Without COM GetOcx stays null, and the control is made from its ProgId. If that
+                // fails or the object does not implement IRegistryAx, the exception is discarded
+                // and ocx stays null. Every property and method then throws
                 // InvalidActiveXStateException instead of reaching the control.
-                this.ocx = (IRegistryAx) base.GetOcx();
+                this.ocx = (IRegistryAx) (base.GetOcx() ?? Interaction.CreateObject("RegistryLib.RegistryAx"));
             }
             catch (Exception)
             {
