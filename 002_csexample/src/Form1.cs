@@ -445,8 +445,13 @@ namespace csexample
             chars = TextBoxData.Text.ToCharArray();
             array = new byte[chars.Length];
              for (int i = 0; i < chars.Length; i++){
-                 // Convert.ToByte throws OverflowException for a character above 255. "AB" becomes
-                 // bytes 41 42.
+                 // Each character is one byte, so a character above 255 refuses the data and
+                 // nothing is written. "AB" becomes bytes 41 42.
+                 if (chars[i] > 255)
+                 {
+                     MessageBox.Show(TextBoxData.Text + " is not valid binary data: a character above 255 is more than one byte.", "Error", MessageBoxButtons.OK);
+                     return;
+                 }
                  array[i] = Convert.ToByte(chars[i]);
                  // {0:X} does not pad, so byte 10 is logged as "A" and not "0A".
                  Output.AppendFormat("{0:X} ", array[i]);

@@ -972,8 +972,29 @@ namespace spsnifferLib
 
         public void Dispose()
         {
-            this.Finalize();
+            this.Release();
             System.GC.SuppressFinalize(this);
+        }
+
+        /// <summary>
+        /// Undoes every subscription still advised and releases the connection point, as the last
+        /// remove does. C# cannot call Finalize, so Dispose calls this.
+        /// </summary>
+        private void Release()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint != null)
+                {
+                    foreach (_ISerialPortMonitorAxEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    {
+                        this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                    }
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                    this.m_ConnectionPoint = null;
+                    this.m_aEventSinkHelpers = null;
+                }
+            }
         }
 
 

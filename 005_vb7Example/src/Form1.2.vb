@@ -132,8 +132,8 @@ Public Class Form1
     End Sub
 
     Private Sub ButtonClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClear.Click
-        AddLog("Registry mamangment activity log...")
         TextBoxLog.Clear()
+        AddLog("Registry mamangment activity log...")
 
     End Sub
 
@@ -337,9 +337,14 @@ Public Class Form1
         ' written.
         Dim W1(UBound(W)) As Byte
         For i = 0 To UBound(W)
+            ' Each character maps to one byte, so a character above U+00FF refuses the data and
+            ' nothing is written.
+            If AscW(W(i)) > 255 Then
+                MessageBox.Show(TextBoxData.Text & " is not valid binary data: a character above 255 is more than one byte.", "Error", MessageBoxButtons.OK)
+                Exit Sub
+            End If
             Str = Str & Hex(Convert.ToInt16(W(i))) & " "
-            ' Each character maps to one byte. "Hi" gives bytes 72 and 105, logged as "48 69 ". A
-            ' character above U+00FF makes Convert.ToByte throw.
+            ' "Hi" gives bytes 72 and 105, logged as "48 69 ".
             W1(i) = Convert.ToByte(W(i))
         Next
         AxRegistryAx1.SetBinaryData(ComboBoxName.Text, W1)

@@ -79,8 +79,9 @@ Public Class Form1
 			Me.LabelDcd.Text = "Unknown"
 			iRecv = 0
 			iSent = 0
-			' If Start fails, the button and the port list are left unchanged.
-			If (AxSerialPortMonitorAx1.Start(Me.ComboBoxPort.SelectedItem.ToString)) Then
+			' If Start fails, the button and the port list are left unchanged. With no port listed
+			' the text is empty, and Start refuses it.
+			If (AxSerialPortMonitorAx1.Start(Me.ComboBoxPort.Text)) Then
 				Me.Button1.Text = "Stop sniffing"
 				' The list stays locked while sniffing, so the selected item named in the
 				' open/close log is the monitored port.

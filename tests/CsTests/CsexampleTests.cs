@@ -168,6 +168,12 @@ public class CsexampleTests : IDisposable
         Assert.Equal(new byte[] { 0x41, 0x42, 0x0A }, Key().GetValue("bytes"));
         Assert.Equal("AB\n", Get("bytes", form.ButtonGetData));
         Assert.Contains("GET: \"bytes\" (type: Binary data) is 41 42 A ", form.TextBoxLog.Text);
+
+        form.ComboBoxName.Text = "wide";
+        form.TextBoxData.Text = "A\u0436";
+        Assert.Equal("Error", ClickAndCloseBox(form.ButtonSetData));
+        Assert.Equal(new[] { "bytes" }, Key().GetValueNames());
+        Assert.DoesNotContain("\"wide\"", form.TextBoxLog.Text);
     }
 
     [Fact]

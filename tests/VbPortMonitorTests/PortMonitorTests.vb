@@ -38,7 +38,7 @@ Public Class PortMonitorTests
     End Sub
 
     <Fact>
-    Public Sub ThePortListHoldsTheFolderPortsWithTheFirstSelected()
+    Public Sub ThePortListHoldsTheFolderPortsAndWithNoneStartIsRefused()
         Open("COM2", "COM1")
         Assert.Equal(New Object() {"COM1", "COM2"}, Form.ComboBoxPort.Items.Cast(Of Object)())
         Assert.Equal(0, Form.ComboBoxPort.SelectedIndex)
@@ -48,6 +48,8 @@ Public Class PortMonitorTests
         Open()
         Assert.Equal(0, Form.ComboBoxPort.Items.Count)
         Assert.Equal(-1, Form.ComboBoxPort.SelectedIndex)
+        Assert.Equal("Warning", ClickAndCloseBox(Form.Button1))
+        Assert.Equal("Start sniffing", Form.Button1.Text)
     End Sub
 
     <Fact>

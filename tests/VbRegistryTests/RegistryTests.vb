@@ -128,6 +128,12 @@ Public Class RegistryTests
         Assert.Equal(New Byte() {&H41, &H42, &HA}, Key().GetValue("bytes"))
         Assert.Equal("AB" & vbLf, GetData("bytes", Form.ButtonGetData))
         Assert.Contains("GET: 'bytes' (type: Binary data) is  41 42 A", Form.TextBoxLog.Text)
+
+        Form.ComboBoxName.Text = "wide"
+        Form.TextBoxData.Text = "A" & ChrW(&H436)
+        Assert.Equal("Error", ClickAndCloseBox(Form.ButtonSetData))
+        Assert.Equal({"bytes"}, Key().GetValueNames())
+        Assert.DoesNotContain("'wide'", Form.TextBoxLog.Text)
     End Sub
 
     <Fact>
@@ -195,10 +201,10 @@ Public Class RegistryTests
     End Sub
 
     <Fact>
-    Public Sub ClearLogEmptiesTheLogAndQuitClosesTheWindow()
+    Public Sub ClearLogLeavesItsHeadingAndQuitClosesTheWindow()
         Form.ButtonDeleteKey.PerformClick()
         Form.ButtonClear.PerformClick()
-        Assert.Equal("", Form.TextBoxLog.Text)
+        Assert.Equal("Registry mamangment activity log..." & vbCrLf, Form.TextBoxLog.Text)
         Form.ButtonQuit.PerformClick()
         Assert.True(Form.IsDisposed)
     End Sub
