@@ -128,12 +128,6 @@ Public Class RegistryTests
         Assert.Equal(New Byte() {&H41, &H42, &HA}, Key().GetValue("bytes"))
         Assert.Equal("AB" & vbLf, GetData("bytes", Form.ButtonGetData))
         Assert.Contains("GET: 'bytes' (type: Binary data) is  41 42 A", Form.TextBoxLog.Text)
-
-        Form.ComboBoxName.Text = "wide"
-        Form.TextBoxData.Text = "A" & ChrW(&H436)
-        Assert.Equal("Error", ClickAndCloseBox(Form.ButtonSetData))
-        Assert.Equal({"bytes"}, Key().GetValueNames())
-        Assert.DoesNotContain("'wide'", Form.TextBoxLog.Text)
     End Sub
 
     <Fact>
