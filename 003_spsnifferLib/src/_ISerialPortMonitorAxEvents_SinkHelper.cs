@@ -41,75 +41,75 @@ namespace spsnifferLib
         /// With no handler attached the event returns without effect. Every event method below
         /// follows the same rule.
         /// </summary>
-        public void OnDTR(bool a)
+        public void OnDTR(bool bDtr)
         {
             if (this.m_OnDTRDelegate != null)
             {
-                this.m_OnDTRDelegate(a);
+                this.m_OnDTRDelegate(bDtr);
             }
         }
 
-        public void OnRTS(bool a)
+        public void OnRTS(bool bRts)
         {
             if (this.m_OnRTSDelegate != null)
             {
-                this.m_OnRTSDelegate(a);
+                this.m_OnRTSDelegate(bRts);
             }
         }
 
-        public void OnDSR(bool a)
+        public void OnDSR(bool bDsr)
         {
             if (this.m_OnDSRDelegate != null)
             {
-                this.m_OnDSRDelegate(a);
+                this.m_OnDSRDelegate(bDsr);
             }
         }
 
-        public void OnCTS(bool a)
+        public void OnCTS(bool bCts)
         {
             if (this.m_OnCTSDelegate != null)
             {
-                this.m_OnCTSDelegate(a);
+                this.m_OnCTSDelegate(bCts);
             }
         }
 
-        public void OnDCD(bool a)
+        public void OnDCD(bool bDcd)
         {
             if (this.m_OnDCDDelegate != null)
             {
-                this.m_OnDCDDelegate(a);
+                this.m_OnDCDDelegate(bDcd);
             }
         }
 
-        public void OnOpenClose(bool a, string b)
+        public void OnOpenClose(bool bOpen, string szPath)
         {
             if (this.m_OnOpenCloseDelegate != null)
             {
-                this.m_OnOpenCloseDelegate(a, b);
+                this.m_OnOpenCloseDelegate(bOpen, szPath);
             }
         }
 
-        public void OnBaudRate(int a)
+        public void OnBaudRate(int lBaudrate)
         {
             if (this.m_OnBaudRateDelegate != null)
             {
-                this.m_OnBaudRateDelegate(a);
+                this.m_OnBaudRateDelegate(lBaudrate);
             }
         }
 
-        public void OnLineControl(int a, int b, int c)
+        public void OnLineControl(int stopBits, int parity, int wordLength)
         {
             if (this.m_OnLineControlDelegate != null)
             {
-                this.m_OnLineControlDelegate(a, b, c);
+                this.m_OnLineControlDelegate(stopBits, parity, wordLength);
             }
         }
 
-        public void OnHandflow(int a, int b, int c, int d)
+        public void OnHandflow(int controlHandShake, int flowReplace, int xOnLimit, int xOffLimit)
         {
             if (this.m_OnHandflowDelegate != null)
             {
-                this.m_OnHandflowDelegate(a, b, c, d);
+                this.m_OnHandflowDelegate(controlHandShake, flowReplace, xOnLimit, xOffLimit);
             }
         }
 
@@ -125,38 +125,38 @@ namespace spsnifferLib
         /// The byte is forwarded by reference, so a handler that assigns to it changes this
         /// method's parameter rather than a copy.
         /// </summary>
-        public void OnReadData(ref byte a, int b)
+        public void OnReadData(ref byte buffer, int count)
         {
             if (this.m_OnReadDataDelegate != null)
             {
-                this.m_OnReadDataDelegate(ref a, b);
+                this.m_OnReadDataDelegate(ref buffer, count);
             }
         }
 
         /// <summary>
         /// Forwards by reference in the same way as OnReadData.
         /// </summary>
-        public void OnWriteData(ref byte a, int b)
+        public void OnWriteData(ref byte buffer, int count)
         {
             if (this.m_OnWriteDataDelegate != null)
             {
-                this.m_OnWriteDataDelegate(ref a, b);
+                this.m_OnWriteDataDelegate(ref buffer, count);
             }
         }
 
-        public void OnRead(object a)
+        public void OnRead(object data)
         {
             if (this.m_OnReadDelegate != null)
             {
-                this.m_OnReadDelegate(a);
+                this.m_OnReadDelegate(data);
             }
         }
 
-        public void OnWrite(object a)
+        public void OnWrite(object data)
         {
             if (this.m_OnWriteDelegate != null)
             {
-                this.m_OnWriteDelegate(a);
+                this.m_OnWriteDelegate(data);
             }
         }
 
@@ -164,19 +164,19 @@ namespace spsnifferLib
         /// All seven arguments are passed on in the order received. The object argument is not
         /// inspected here.
         /// </summary>
-        public void OnIrp(int a, int b, bool c, int d, object e, int f, int g)
+        public void OnIrp(int majorFunction, int ioControlCode, bool bUpDown, int status, object data, int lowTimestamp, int highTimestamp)
         {
             if (this.m_OnIrpDelegate != null)
             {
-                this.m_OnIrpDelegate(a, b, c, d, e, f, g);
+                this.m_OnIrpDelegate(majorFunction, ioControlCode, bUpDown, status, data, lowTimestamp, highTimestamp);
             }
         }
 
-        public void OnTimeouts(int a, int b, int c, int d, int e)
+        public void OnTimeouts(int readIntervalTimeout, int readTotalTimeoutMultiplier, int readTotalTimeoutConstant, int writeTotalTimeoutMultiplier, int writeTotalTimeoutConstant)
         {
             if (this.m_OnTimeoutsDelegate != null)
             {
-                this.m_OnTimeoutsDelegate(a, b, c, d, e);
+                this.m_OnTimeoutsDelegate(readIntervalTimeout, readTotalTimeoutMultiplier, readTotalTimeoutConstant, writeTotalTimeoutMultiplier, writeTotalTimeoutConstant);
             }
         }
 
