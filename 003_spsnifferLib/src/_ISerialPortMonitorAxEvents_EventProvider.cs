@@ -13,11 +13,11 @@ namespace spsnifferLib
             System.Runtime.InteropServices.ComTypes.IConnectionPoint pOut = null;
             // This GUID identifies the outgoing event interface that the sink helpers implement.
             // It must match the component's event interface, or FindConnectionPoint fails.
-            System.Guid iID = new System.Guid(new byte[] { 54, 76, 3, 181, 215, 79, 254, 68, 152, 199, 212, 92, 231, 84, 133, 48 });
+            System.Guid iID = typeof(_ISerialPortMonitorAxEvents).GUID;
             // FindConnectionPoint reports failure by throwing, so m_ConnectionPoint stays null and
             // the next add calls Init again.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref iID, out pOut);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) pOut;
+            this.m_ConnectionPoint = pOut;
             // The list is created only after the connection point is found, so a failed lookup
             // leaves no empty list behind.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
