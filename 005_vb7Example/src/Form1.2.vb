@@ -138,10 +138,9 @@ Public Class Form1
     End Sub
 
     Private Sub ComboBoxName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxName.TextChanged
-        Dim X As AxHost = AxRegistryAx1
         ' Setting ComboBoxName.Text in EnableControl, including from Form1_Load, raises this
         ' event, so skip the lookup while the component's OcxState is Nothing.
-        If IsNothing(X.OcxState) Then Exit Sub
+        If IsNothing(AxRegistryAx1.OcxState) Then Exit Sub
 
         If AxRegistryAx1.ValueExists(ComboBoxName.Text) Then
             ' The expandable-string check must come first: any non-empty GetExpandString result is
